@@ -1,0 +1,7 @@
+Public Class MainForm
+    Inherits Form
+
+    Public Sub New()
+        Controls.Add(New PropertyGrid With {.Dock = DockStyle.Fill, .SelectedObject = My.Settings})
+    End Sub
+End Class
